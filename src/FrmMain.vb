@@ -1178,10 +1178,10 @@ Public Class FrmMain
         SerialPort1.Read(Wdata, 0, bytesize)
         rdata = ""
         For ReadNum = 0 To bytesize - 1
-            ' The byte is first turned into decimal text, then Hex converts it back. Example: 63 →
-            ' "63" → "3F". No leading zero is added, so 5 becomes "5".
+            ' The byte is first turned into decimal text, then Hex converts it back, padded to two
+            ' digits. Example: 63 → "63" → "3F"; 5 becomes "05".
             dataStr = Wdata(ReadNum)                               '数値を　16進数に変更して表示
-            dataStr = Hex(dataStr)
+            dataStr = Hex(dataStr).PadLeft(2, "0"c)
             rdata = rdata & dataStr
         Next
         Return rdata
