@@ -473,6 +473,7 @@ Public Class FrmMain
                 BtnStop.Enabled = False
                 RdBtnOneShot.Enabled = True
                 BtnStart.Enabled = True
+                Button3.Enabled = True
             End If
 
             If CreateLog() = False Then                                 'ログへの書き込み失敗の場合はTIMER停止

@@ -1,18 +1,147 @@
-<Collection("Ui")>
+Imports System.Text
+
+''' <summary>情報取得, the measurements, the CSV log and their error paths, against the sensor stand-in.</summary>
 Public Class MeasurementTests
 
+    Private Shared Function Connected() As FrmMain
+        Dim form As FrmMain = OpenForm()
+        ChoosePort(form, SensorStandIn.Port)
+        Assert.Equal("", MessagesDuring(Sub() form.BtnInfo.PerformClick()))
+        Return form
+    End Function
+
+    Private Shared Function NewFolder() As String
+        Dim folder As String = Path.Combine(Path.GetTempPath(), "wd5-" & Guid.NewGuid().ToString("N"))
+        Directory.CreateDirectory(folder)
+        Return folder
+    End Function
+
     <Fact>
-    Public Sub OneShot5WET()
-        Using New SensorStandIn("--model", "5WET", "--readings", "+55.4+0.80-3.2")
-            Dim form As FrmMain = OpenForm()
-            ChoosePort(form, SensorStandIn.Port)
-            Assert.Equal("", MessagesDuring(Sub() form.BtnInfo.PerformClick()))
-            Assert.Equal("5WET", form.TextBox1.Text)
+    Public Sub PortChoiceAndInfoShowTheSensor()
+        Using New SensorStandIn("--model", "5WT", "--serial", "87654321", "--version", "204")
+            Dim form As FrmMain = Connected()
+            Assert.Equal(SensorStandIn.Port, form.SerialPort1.PortName)
+            Assert.Equal({"5WT ", "87654321", "2.04", "WD5-USB"}, {form.TextBox1.Text, form.TextBox2.Text, form.TxtVer.Text, form.TxtSensorType.Text})
+            Assert.True(form.BtnStart.Enabled)
+            Assert.False(form.BtnMonLog.Enabled)
+            Assert.False(form.SerialPort1.IsOpen)
+            form.Close()
+        End Using
+    End Sub
+
+    <Theory>
+    <InlineData("5WET", "+55.4+0.80-3.2", "55.4|0.80|-3.2", "測定日時,水分[%],EC[mS/cm],温度[℃],", ",55.4,0.80,-3.2,")>
+    <InlineData("5WT", "+48.1+21.5", "48.1||21.5", "測定日時,水分[%],温度[℃],", ",48.1,21.5,")>
+    <InlineData("5WTA", "+30.2+19.0+0.01-0.02+0.98", "30.2||19.0", "測定日時,水分[%],温度[℃],X軸[g],Y軸[g],Z軸[g],", ",30.2,19.0,0.01,-0.02,0.98")>
+    Public Sub OneShotShowsChartsAndLogsTheReading(model As String, reading As String, labels As String, header As String, row As String)
+        Using New SensorStandIn("--model", model, "--serial", "SN" & model.PadRight(6, "0"c), "--readings", reading)
+            Dim form As FrmMain = Connected()
             form.RdBtnOneShot.Checked = True
+            form.ChkSave.Checked = True
+            form.TxtLog.Text = NewFolder()
+            Assert.Equal("", MessagesDuring(Sub() form.BtnStart.PerformClick()))
+            Assert.Equal(labels, String.Join("|", form.Label14.Text, form.Label17.Text, form.Label20.Text))
+            Dim values As String() = reading.Substring(1).Replace("-", "+-").Split("+"c)
+            Assert.Equal(CDbl(values(0)), form.Chart1.Series("水分").Points.Single().YValues(0))
+            If model = "5WTA" Then Assert.Equal(CDbl(values(4)), form.Chart2.Series("Z軸").Points.Single().YValues(0))
+            If model = "5WET" Then Assert.Equal(CDbl(values(1)), form.Chart1.Series("EC").Points.Single().YValues(0))
+            Assert.True(form.BtnStart.Enabled)
+            Assert.False(form.SerialPort1.IsOpen)
+
+            Assert.Equal("", MessagesDuring(Sub() form.BtnStart.PerformClick()))
+            Assert.Equal(2, form.Chart1.Series("水分").Points.Count)
+            Dim lines As String() = File.ReadAllLines(Path.Combine(form.TxtLog.Text, form.TextBox2.Text & ".csv"), Encoding.GetEncoding("Shift_JIS"))
+            Assert.Equal(3, lines.Length)
+            Assert.Equal(header, lines(0))
+            Assert.EndsWith(row, lines(1))
+            Assert.EndsWith(row, lines(2))
+            form.Close()
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ContinuousMeasuresOnTheTimerUntilStopped()
+        Using New SensorStandIn("--readings", "+55.4+0.80-3.2;+56.0+0.81-3.0")
+            Dim form As FrmMain = Connected()
+            form.CmbTime.Text = "2秒"
             Assert.Equal("", MessagesDuring(Sub() form.BtnStart.PerformClick()))
             Assert.Equal("55.4", form.Label14.Text)
-            Assert.Equal("0.80", form.Label17.Text)
-            Assert.Equal("-3.2", form.Label20.Text)
+            Assert.True(form.SerialPort1.IsOpen)
+            Assert.False(form.BtnInfo.Enabled Or form.CmbPort.Enabled Or form.CmbTime.Enabled Or form.BtnStart.Enabled)
+            Assert.True(PumpUntil(Function() form.Chart1.Series("水分").Points.Count = 2, 4))
+            Assert.Equal("56.0", form.Label14.Text)
+
+            form.BtnStop.PerformClick()
+            Assert.False(form.Timer1.Enabled)
+            Assert.False(form.SerialPort1.IsOpen)
+            Assert.True(form.BtnInfo.Enabled And form.CmbPort.Enabled And form.CmbTime.Enabled And form.BtnStart.Enabled And form.Button3.Enabled)
+            Assert.False(PumpUntil(Function() form.Chart1.Series("水分").Points.Count > 2, 3))
+            form.Close()
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ContinuousStopsItselfWhenTheSensorGoesAway()
+        Dim sensor As New SensorStandIn()
+        Dim form As FrmMain = Connected()
+        form.CmbTime.Text = "2秒"
+        Assert.Equal("", MessagesDuring(Sub() form.BtnStart.PerformClick()))
+        sensor.Dispose()
+        Assert.Equal("通信エラー(エラーコード:10)", MessagesDuring(Sub() PumpUntil(Function() form.BtnStart.Enabled, 10)))
+        Assert.False(form.Timer1.Enabled)
+        Assert.True(form.BtnInfo.Enabled And form.CmbPort.Enabled And form.Button3.Enabled)
+        form.Close()
+    End Sub
+
+    <Fact>
+    Public Sub CancelledFolderChoiceKeepsTheFolder()
+        Dim form As FrmMain = OpenForm()
+        form.TxtLog.Text = "/tmp/wd5-kept"
+        MessagesDuring(Sub() form.Button3.PerformClick())
+        Assert.Equal("/tmp/wd5-kept", form.TxtLog.Text)
+        form.Close()
+    End Sub
+
+    <Fact>
+    Public Sub SilentSensorGivesCommunicationErrors()
+        Dim form As FrmMain
+        Using New SensorStandIn()
+            form = Connected()
+        End Using
+        form.RdBtnOneShot.Checked = True
+        Using New SensorStandIn("--no-sensor")
+            Assert.Equal("通信エラー(エラーコード:10)", MessagesDuring(Sub() form.BtnStart.PerformClick()))
+            Assert.True(form.BtnStart.Enabled And form.Button3.Enabled)
+            form.RdBtnCont.Checked = True
+            Assert.Equal("通信エラー(エラーコード:10)", MessagesDuring(Sub() form.BtnStart.PerformClick()))
+            Assert.False(form.Timer1.Enabled Or form.BtnStop.Enabled)
+            Assert.True(form.BtnStart.Enabled And form.Button3.Enabled And form.RdBtnOneShot.Enabled)
+            Assert.Equal("通信エラー(エラーコード:0)", MessagesDuring(Sub() form.BtnInfo.PerformClick()))
+            Assert.True(form.BtnInfo.Enabled)
+        End Using
+        form.Close()
+    End Sub
+
+    <Fact>
+    Public Sub UnknownModelIsReported()
+        Using New SensorStandIn("--model", "5WXX")
+            Dim form As FrmMain = Connected()
+            form.RdBtnOneShot.Checked = True
+            Assert.Equal("該当するタイプ無し", MessagesDuring(Sub() form.BtnStart.PerformClick()))
+            form.Close()
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub UnwritableLogIsReported()
+        Using New SensorStandIn()
+            Dim form As FrmMain = Connected()
+            form.RdBtnOneShot.Checked = True
+            form.ChkSave.Checked = True
+            Dim blocker As String = Path.Combine(NewFolder(), "file")
+            File.WriteAllText(blocker, "")
+            form.TxtLog.Text = Path.Combine(blocker, "logs")
+            Assert.Equal("ファイルが開かれています(エラーコード:200)", MessagesDuring(Sub() form.BtnStart.PerformClick()))
             form.Close()
         End Using
     End Sub
