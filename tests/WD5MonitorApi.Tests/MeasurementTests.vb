@@ -3,19 +3,6 @@ Imports System.Text
 ''' <summary>情報取得, the measurements, the CSV log and their error paths, against the sensor stand-in.</summary>
 Public Class MeasurementTests
 
-    Private Shared Function Connected() As FrmMain
-        Dim form As FrmMain = OpenForm()
-        ChoosePort(form, SensorStandIn.Port)
-        Assert.Equal("", MessagesDuring(Sub() form.BtnInfo.PerformClick()))
-        Return form
-    End Function
-
-    Private Shared Function NewFolder() As String
-        Dim folder As String = Path.Combine(Path.GetTempPath(), "wd5-" & Guid.NewGuid().ToString("N"))
-        Directory.CreateDirectory(folder)
-        Return folder
-    End Function
-
     <Fact>
     Public Sub PortChoiceAndInfoShowTheSensor()
         Using New SensorStandIn("--model", "5WT", "--serial", "87654321", "--version", "204")

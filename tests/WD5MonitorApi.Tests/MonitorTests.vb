@@ -7,9 +7,7 @@ Public Class MonitorTests
     Private Shared Function ConnectedToMonitor(folder As String) As FrmMain
         Environment.SetEnvironmentVariable("WD5_MON", "1")
         Try
-            Dim form As FrmMain = OpenForm()
-            ChoosePort(form, SensorStandIn.Port)
-            Assert.Equal("", MessagesDuring(Sub() form.BtnInfo.PerformClick()))
+            Dim form As FrmMain = Connected()
             Assert.Equal("WD5-MON", form.TxtSensorType.Text)
             Assert.True(form.BtnMonLog.Enabled)
             form.TabControl1.SelectedIndex = 2
@@ -23,7 +21,7 @@ Public Class MonitorTests
 
     <Fact>
     Public Sub LogFillsTheGridAndWritesTheCsv()
-        Dim folder As String = Path.Combine(Path.GetTempPath(), "wd5-" & Guid.NewGuid().ToString("N"))
+        Dim folder As String = Path.Combine(NewFolder(), "log")
         Using New SensorStandIn("--serial", "MON00001", "--monitor", "107", "--readings", "+55.4+0.80+3.2;+1.2+0.05+25.0;+60.0+4.10+35.5")
             Dim form As FrmMain = ConnectedToMonitor(folder)
             Assert.Equal("", MessagesDuring(Sub() form.BtnMonLog.PerformClick()))
@@ -39,7 +37,7 @@ Public Class MonitorTests
 
     <Fact>
     Public Sub EmptyLogSaysSoAndWritesNothing()
-        Dim folder As String = Path.Combine(Path.GetTempPath(), "wd5-" & Guid.NewGuid().ToString("N"))
+        Dim folder As String = Path.Combine(NewFolder(), "log")
         Using New SensorStandIn("--records", "0")
             Dim form As FrmMain = ConnectedToMonitor(folder)
             Assert.Equal("ログがありません", MessagesDuring(Sub() form.BtnMonLog.PerformClick()))
@@ -51,9 +49,7 @@ Public Class MonitorTests
     <Fact>
     Public Sub MonitorTabIsRefusedForWD5USB()
         Using New SensorStandIn()
-            Dim form As FrmMain = OpenForm()
-            ChoosePort(form, SensorStandIn.Port)
-            Assert.Equal("", MessagesDuring(Sub() form.BtnInfo.PerformClick()))
+            Dim form As FrmMain = Connected()
             Assert.Equal("センサモデルがWD5-MONではありません(エラーコード:300)", MessagesDuring(Sub() form.TabControl1.SelectedIndex = 2))
             Assert.Equal(0, form.TabControl1.SelectedIndex)
             form.Close()

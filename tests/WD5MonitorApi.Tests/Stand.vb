@@ -35,6 +35,20 @@ Friend Module Ui
         Return form
     End Function
 
+    ''' <summary>Opens the form, chooses the stand-in's port and runs 情報取得.</summary>
+    Friend Function Connected() As FrmMain
+        Dim form As FrmMain = OpenForm()
+        ChoosePort(form, SensorStandIn.Port)
+        Assert.Equal("", MessagesDuring(Sub() form.BtnInfo.PerformClick()))
+        Return form
+    End Function
+
+    Friend Function NewFolder() As String
+        Dim folder As String = Path.Combine(Path.GetTempPath(), "wd5-" & Guid.NewGuid().ToString("N"))
+        Directory.CreateDirectory(folder)
+        Return folder
+    End Function
+
     ''' <summary>Chooses the port in the drop-down as a user does, closing it on the choice.</summary>
     Friend Sub ChoosePort(form As FrmMain, port As String)
         form.CmbPort.SelectedItem = port
