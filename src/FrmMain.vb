@@ -103,7 +103,7 @@ Public Class FrmMain
         ChartCnt = 0                            'グラフ描画カウント初期化
 
         ' Monitor records are written into these rows by index; rows are never added later.
-        For i As UInt16 = 0 To 18
+        For i As UInt16 = 0 To 19
             DataGridView1.Rows.Add()
         Next
 

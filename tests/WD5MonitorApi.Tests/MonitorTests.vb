@@ -36,6 +36,21 @@ Public Class MonitorTests
     End Sub
 
     <Fact>
+    Public Sub FullLogFillsTwentyRows()
+        Dim folder As String = Path.Combine(NewFolder(), "log")
+        Using New SensorStandIn("--serial", "MON00020", "--readings", String.Join(";", Enumerable.Range(1, 20).Select(Function(n) "+" & n & ".0+0.10+2.0")))
+            Dim form As FrmMain = ConnectedToMonitor(folder)
+            Assert.Equal("", MessagesDuring(Sub() form.BtnMonLog.PerformClick()))
+            Assert.Equal(Enumerable.Range(1, 20).Select(Function(n) n & "," & n & ".0"),
+                         Enumerable.Range(0, 20).Select(Function(r) String.Join(",", form.DataGridView1.Rows(r).Cells(0).Value, form.DataGridView1.Rows(r).Cells(1).Value)))
+            Dim lines As String() = File.ReadAllLines(Path.Combine(folder, "WD5-MON_MON00020.csv"), Encoding.GetEncoding("Shift_JIS"))
+            Assert.Equal(24, lines.Length)
+            Assert.Equal("20,20.0,0.10,2.0,", lines(23))
+            form.Close()
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub EmptyLogSaysSoAndWritesNothing()
         Dim folder As String = Path.Combine(NewFolder(), "log")
         Using New SensorStandIn("--records", "0")
