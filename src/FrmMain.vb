@@ -493,7 +493,7 @@ Public Class FrmMain
             MeasureStart()                                             '単発測定
             BtnStart.Enabled = True
             ' A one-shot measurement closes the port before the log is written; CreateLog reads
-            ' only the labels and GetData.
+            ' only GetData.
             SerialPort1.Close()
             CreateLog()
             Button3.Enabled = True
@@ -918,14 +918,14 @@ Public Class FrmMain
                 Dim sw As New System.IO.StreamWriter(logFileFullPath, True, enc)       'ファイルオープン
 
                 If TextBox1.Text = "5WTA" Then                                          '加速度あり
-                    Data = Data & timefmaet.ToString & "," & Label14.Text & "," _
-                     & Label20.Text & "," & GetData(3) & "," & GetData(4) & "," & GetData(5) & vbCrLf
+                    Data = Data & timefmaet.ToString & "," & GetData(0) & "," _
+                     & GetData(2) & "," & GetData(3) & "," & GetData(4) & "," & GetData(5) & vbCrLf
                 ElseIf TextBox1.Text = "5WT " Then                                      '温度あり
-                    Data = Data & timefmaet.ToString & "," & Label14.Text & "," _
-                  & Label20.Text & "," & vbCrLf
+                    Data = Data & timefmaet.ToString & "," & GetData(0) & "," _
+                  & GetData(2) & "," & vbCrLf
                 Else
-                    Data = Data & timefmaet.ToString & "," & Label14.Text & "," _
-                & Label17.Text & "," & Label20.Text & "," & vbCrLf
+                    Data = Data & timefmaet.ToString & "," & GetData(0) & "," _
+                & GetData(1) & "," & GetData(2) & "," & vbCrLf
                 End If
 
                 sw.Write(Data)                                                          'ログ記録処理

@@ -17,12 +17,13 @@ Public Class MeasurementTests
     End Sub
 
     <Theory>
-    <InlineData("5WET", "+55.4+0.80-3.2", "55.4|0.80|-3.2", "測定日時,水分[%],EC[mS/cm],温度[℃],", ",55.4,0.80,-3.2,")>
-    <InlineData("5WT", "+48.1+21.5", "48.1||21.5", "測定日時,水分[%],温度[℃],", ",48.1,21.5,")>
-    <InlineData("5WTA", "+30.2+19.0+0.01-0.02+0.98", "30.2||19.0", "測定日時,水分[%],温度[℃],X軸[g],Y軸[g],Z軸[g],", ",30.2,19.0,0.01,-0.02,0.98")>
-    Public Sub OneShotShowsChartsAndLogsTheReading(model As String, reading As String, labels As String, header As String, row As String)
+    <InlineData("5WET", 0, "+55.4+0.80-3.2", "55.4|0.80|-3.2", "測定日時,水分[%],EC[mS/cm],温度[℃],", ",55.4,0.80,-3.2,")>
+    <InlineData("5WT", 0, "+48.1+21.5", "48.1||21.5", "測定日時,水分[%],温度[℃],", ",48.1,21.5,")>
+    <InlineData("5WTA", 1, "+30.2+19.0+0.01-0.02+0.98", "0.01|-0.02|0.98", "測定日時,水分[%],温度[℃],X軸[g],Y軸[g],Z軸[g],", ",30.2,19.0,0.01,-0.02,0.98")>
+    Public Sub OneShotShowsChartsAndLogsTheReading(model As String, tab As Integer, reading As String, labels As String, header As String, row As String)
         Using New SensorStandIn("--model", model, "--serial", "SN" & model.PadRight(6, "0"c), "--readings", reading)
             Dim form As FrmMain = Connected()
+            form.TabControl1.SelectedIndex = tab
             form.RdBtnOneShot.Checked = True
             form.ChkSave.Checked = True
             form.TxtLog.Text = NewFolder()
