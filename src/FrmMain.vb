@@ -724,8 +724,9 @@ Public Class FrmMain
 
         '取得値をテーブルに登録
         G = 0
-        ' Once ChartCnt is 1000, each new reading shifts rows 1–1000 down by one and is written at
-        ' row 1000, while ChartCnt stays 1000. Only the columns of the current model are shifted.
+        ' Once ChartCnt is 1000, each new reading shifts the rows down by one and is written at
+        ' row 999, the last row drawn, while ChartCnt stays 1000. Only the columns of the current
+        ' model are shifted.
         If ChartCnt = 1000 Then                                         '最大数を超えたら１つ前に詰める
             G = 0
             While G <= 999
@@ -740,6 +741,7 @@ Public Class FrmMain
                 End If
                 G = G + 1
             End While
+            ChartCnt = 999
         End If
         ChartBuffer(ChartCnt, 0) = GetData(0)                  '新規データ
         ChartBuffer(ChartCnt, 2) = GetData(2)                  '新規データ

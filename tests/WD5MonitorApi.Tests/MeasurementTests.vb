@@ -48,6 +48,22 @@ Public Class MeasurementTests
     End Sub
 
     <Fact>
+    Public Sub ChartsShowTheNewestTwentyAfterAThousandReadings()
+        Using New SensorStandIn("--readings", "+10.0+0.10+1.0;+20.0+0.20+2.0;+30.0+0.30+3.0")
+            Dim form As FrmMain = Connected()
+            form.RdBtnOneShot.Checked = True
+            Assert.Equal("", MessagesDuring(Sub()
+                                                 For n As Integer = 1 To 1002
+                                                     form.BtnStart.PerformClick()
+                                                 Next
+                                             End Sub))
+            Dim newest = Enumerable.Range(983, 20).Select(Function(n) CDbl(((n - 1) Mod 3) * 10 + 10))
+            Assert.Equal(newest, form.Chart1.Series("水分").Points.Select(Function(p) p.YValues(0)))
+            form.Close()
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub ContinuousMeasuresOnTheTimerUntilStopped()
         Using New SensorStandIn("--readings", "+55.4+0.80-3.2;+56.0+0.81-3.0")
             Dim form As FrmMain = Connected()
