@@ -474,6 +474,7 @@ Public Class FrmMain
                 RdBtnOneShot.Enabled = True
                 BtnStart.Enabled = True
                 Button3.Enabled = True
+                Exit Sub
             End If
 
             If CreateLog() = False Then                                 'ログへの書き込み失敗の場合はTIMER停止
@@ -490,12 +491,14 @@ Public Class FrmMain
                 Exit Sub
             End If
         Else
-            MeasureStart()                                             '単発測定
+            Dim Measured As Boolean = MeasureStart()                   '単発測定
             BtnStart.Enabled = True
             ' A one-shot measurement closes the port before the log is written; CreateLog reads
-            ' only GetData.
+            ' only GetData. A failed measurement writes no row.
             SerialPort1.Close()
-            CreateLog()
+            If Measured = True Then
+                CreateLog()
+            End If
             Button3.Enabled = True
         End If
     End Sub
@@ -809,7 +812,7 @@ Public Class FrmMain
                 If TxtSensorType.Text = "WD5-MON" Then                  'MON使用可
                     BtnMonLog.Enabled = True
                 End If
-
+                Exit Sub
             End If
 
             If CreateLog() = False Then

@@ -89,11 +89,15 @@ Public Class MeasurementTests
         Dim sensor As New SensorStandIn()
         Dim form As FrmMain = Connected()
         form.CmbTime.Text = "2秒"
+        form.ChkSave.Checked = True
+        form.TxtLog.Text = NewFolder()
         Assert.Equal("", MessagesDuring(Sub() form.BtnStart.PerformClick()))
         sensor.Dispose()
         Assert.Equal("通信エラー(エラーコード:10)", MessagesDuring(Sub() PumpUntil(Function() form.BtnStart.Enabled, 10)))
         Assert.False(form.Timer1.Enabled)
         Assert.True(form.BtnInfo.Enabled And form.CmbPort.Enabled And form.Button3.Enabled)
+        ' The header and the first reading; the failed measurement adds no row.
+        Assert.Equal(2, File.ReadAllLines(Path.Combine(form.TxtLog.Text, form.TextBox2.Text & ".csv")).Length)
         form.Close()
     End Sub
 
@@ -113,13 +117,18 @@ Public Class MeasurementTests
             form = Connected()
         End Using
         form.RdBtnOneShot.Checked = True
+        form.ChkSave.Checked = True
+        form.TxtLog.Text = NewFolder()
+        Dim log As String = Path.Combine(form.TxtLog.Text, form.TextBox2.Text & ".csv")
         Using New SensorStandIn("--no-sensor")
             Assert.Equal("通信エラー(エラーコード:10)", MessagesDuring(Sub() form.BtnStart.PerformClick()))
             Assert.True(form.BtnStart.Enabled And form.Button3.Enabled)
+            Assert.False(File.Exists(log))
             form.RdBtnCont.Checked = True
             Assert.Equal("通信エラー(エラーコード:10)", MessagesDuring(Sub() form.BtnStart.PerformClick()))
             Assert.False(form.Timer1.Enabled Or form.BtnStop.Enabled)
             Assert.True(form.BtnStart.Enabled And form.Button3.Enabled And form.RdBtnOneShot.Enabled)
+            Assert.False(File.Exists(log))
             Assert.Equal("通信エラー(エラーコード:0)", MessagesDuring(Sub() form.BtnInfo.PerformClick()))
             Assert.True(form.BtnInfo.Enabled)
         End Using
