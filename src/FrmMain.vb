@@ -920,7 +920,7 @@ Public Class FrmMain
                     End If
                 End If
 
-                Dim sw As New System.IO.StreamWriter(logFileFullPath, True, enc)       'ファイルオープン
+                Using sw As New System.IO.StreamWriter(logFileFullPath, True, enc)     'ファイルオープン
 
                 If TextBox1.Text = "5WTA" Then                                          '加速度あり
                     Data = Data & timefmaet.ToString & "," & GetData(0) & "," _
@@ -934,9 +934,9 @@ Public Class FrmMain
                 End If
 
                 sw.Write(Data)                                                          'ログ記録処理
-                sw.Close()
+                End Using
 
-            Catch ex As IOException                                                    'ログファイル書き込み失敗
+            Catch ex As Exception                                                      'ログファイル書き込み失敗
                 If RdBtnCont.Checked = True Then                                    'タイマー停止
                     Timer1.Enabled = False
                 End If
@@ -1225,7 +1225,7 @@ Public Class FrmMain
                     Data = Data & "測定回数,水分[%],EC[mS/cm],温度[℃]," & vbCrLf   '項目記載
                 End If
 
-                Dim sw As New System.IO.StreamWriter(logFileFullPath, True, enc)       'ファイルオープン
+                Using sw As New System.IO.StreamWriter(logFileFullPath, True, enc)     'ファイルオープン
 
                 ' Cnt is inclusive; rows 0 to Cnt must already have been filled by Button5_Click.
                 For DataNum = 0 To Cnt
@@ -1244,9 +1244,9 @@ Public Class FrmMain
 
 
                 sw.Write(Data)                                                          'ログ記録処理
-                sw.Close()
+                End Using
 
-            Catch ex As IOException                                                    'ログファイル書き込み失敗
+            Catch ex As Exception                                                      'ログファイル書き込み失敗
                 MessageBox.Show("ファイルが開かれています(エラーコード:201)", "エラー")
                 Return False
             End Try

@@ -155,6 +155,9 @@ Public Class MeasurementTests
             File.WriteAllText(blocker, "")
             form.TxtLog.Text = Path.Combine(blocker, "logs")
             Assert.Equal("ファイルが開かれています(エラーコード:200)", MessagesDuring(Sub() form.BtnStart.PerformClick()))
+            ' A folder that refuses new files, even to root.
+            form.TxtLog.Text = "/sys"
+            Assert.Equal("ファイルが開かれています(エラーコード:200)", MessagesDuring(Sub() form.BtnStart.PerformClick()))
             form.Close()
         End Using
     End Sub

@@ -31,6 +31,8 @@ Public Class MonitorTests
             Assert.Equal({"シリアルNo,MON00001,", "センサバージョン,1.23,", "WD5-MONバージョン,1.07,", "測定回数,水分[%],EC[mS/cm],温度[℃],",
                           "1,55.4,0.80,3.2,", "2,1.2,0.05,25.0,", "3,60.0,4.10,35.5,"},
                          File.ReadAllLines(Path.Combine(folder, "WD5-MON_MON00001.csv"), Encoding.GetEncoding("Shift_JIS")))
+            form.TxtLog.Text = "/sys"
+            Assert.Equal("ファイルが開かれています(エラーコード:201)", MessagesDuring(Sub() form.BtnMonLog.PerformClick()))
             form.Close()
         End Using
     End Sub
