@@ -39,7 +39,7 @@ Public Class FrmMain
     ''' <summary>
     ''' Rows 0–1000 hold readings in the same column order as GetData.
     ''' </summary>
-    Private ChartBuffer(1000, 6) As String
+    Private ChartBuffer(MaxBuffer, 6) As String
 
 
     ''' <summary>
@@ -730,7 +730,7 @@ Public Class FrmMain
         ' Once ChartCnt is 1000, each new reading shifts the rows down by one and is written at
         ' row 999, the last row drawn, while ChartCnt stays 1000. Only the columns of the current
         ' model are shifted.
-        If ChartCnt = 1000 Then                                         '最大数を超えたら１つ前に詰める
+        If ChartCnt = MaxBuffer Then                                    '最大数を超えたら１つ前に詰める
             G = 0
             While G <= 999
                 ChartBuffer(G, 0) = ChartBuffer(G + 1, 0)
@@ -756,7 +756,7 @@ Public Class FrmMain
             ChartBuffer(ChartCnt, 4) = GetData(4)
             ChartBuffer(ChartCnt, 5) = GetData(5)
         End If
-        If ChartCnt < 1000 Then                               'カーソルカウントアップ
+        If ChartCnt < MaxBuffer Then                          'カーソルカウントアップ
             ChartCnt = ChartCnt + 1
         End If
         DrawChart()
