@@ -25,7 +25,7 @@ Public Class FrmMain
     ''' <summary>
     ''' "-" when that sign was a minus, otherwise "".
     ''' </summary>
-    Private SetPos As String 'データ設定符号反転
+    Private LastSign As String 'データ設定符号反転
     Private SetSyn(6) As String
     ''' <summary>
     ''' Index 0 moisture, 1 EC, 2 temperature, 3–5 acceleration X, Y and Z, each held as sign plus
@@ -582,9 +582,9 @@ Public Class FrmMain
         ' Everything up to and including it is dropped before the first value.
         Point = InStr(DataStr, "+", vbTextCompare)
         TEMP2 = InStr(DataStr, "-", vbTextCompare)
-        ' The first value is always stored without a sign character, because SetPos is cleared
+        ' The first value is always stored without a sign character, because LastSign is cleared
         ' here and nothing sets it before SetSyn(0) is read.
-        SetPos = ""
+        LastSign = ""
 
         If TEMP2 > 0 And TEMP2 < Point Then
             Point = TEMP2
@@ -595,21 +595,21 @@ Public Class FrmMain
             Case "5WET"
                 ' Worked example for 5WET, with DataStr "0+55.4+0.80-3.2" plus one trailing
                 ' character. Point is 2, so this leaves "55.4+0.80-3.2…". The next steps give
-                ' "55.4", then "0.80" with SetPos "-", then "-3.2" from GetLastData.
+                ' "55.4", then "0.80" with LastSign "-", then "-3.2" from GetLastData.
                 DataStr = Mid(DataStr, Point + 1, DataStr.Length - Point)
-                ' SetPos must be read before the next GetTempData call overwrites it. So the sign
+                ' LastSign must be read before the next GetTempData call overwrites it. So the sign
                 ' stored with each value is the one that ended the previous value.
-                SetSyn(0) = SetPos
+                SetSyn(0) = LastSign
                 Tstr = GetTempData(DataStr)
                 DataStr = Mid(DataStr, GetPos + 1, DataStr.Length - GetPos)
                 GetData(0) = SetSyn(0) & Tstr
 
-                SetSyn(1) = SetPos
+                SetSyn(1) = LastSign
                 CN = GetTempData(DataStr)
                 DataStr = Mid(DataStr, GetPos + 1, DataStr.Length - GetPos)
                 GetData(1) = SetSyn(1) & CN
 
-                SetSyn(2) = SetPos
+                SetSyn(2) = LastSign
                 ' The last value has no sign after it, so GetLastData drops only the final
                 ' character of what remains.
                 TE = GetLastData(DataStr)
@@ -617,39 +617,39 @@ Public Class FrmMain
                 GetData(2) = SetSyn(2) & TE
             Case "5WT "
                 DataStr = Mid(DataStr, Point + 1, DataStr.Length - Point)
-                SetSyn(0) = SetPos
+                SetSyn(0) = LastSign
                 Tstr = GetTempData(DataStr)
                 DataStr = Mid(DataStr, GetPos + 1, DataStr.Length - GetPos)
                 GetData(0) = SetSyn(0) & Tstr
 
-                SetSyn(2) = SetPos
+                SetSyn(2) = LastSign
                 TE = GetLastData(DataStr)
                 DataStr = Mid(DataStr, GetPos + 1, DataStr.Length - 1)
                 GetData(2) = SetSyn(2) & TE
 
             Case "5WTA"
                 DataStr = Mid(DataStr, Point + 1, DataStr.Length - Point)
-                SetSyn(0) = SetPos
+                SetSyn(0) = LastSign
                 Tstr = GetTempData(DataStr)
                 DataStr = Mid(DataStr, GetPos + 1, DataStr.Length - GetPos)
                 GetData(0) = SetSyn(0) & Tstr
 
-                SetSyn(2) = SetPos                                                  'データの符号を一定化
+                SetSyn(2) = LastSign                                                'データの符号を一定化
                 TE = GetTempData(DataStr)
                 DataStr = Mid(DataStr, GetPos + 1, DataStr.Length - GetPos)
                 GetData(2) = SetSyn(2) & TE
 
-                SetSyn(3) = SetPos
+                SetSyn(3) = LastSign
                 AX = GetTempData(DataStr)
                 DataStr = Mid(DataStr, GetPos + 1, DataStr.Length - GetPos)
                 GetData(3) = SetSyn(3) & AX
 
-                SetSyn(4) = SetPos
+                SetSyn(4) = LastSign
                 AY = GetTempData(DataStr)
                 DataStr = Mid(DataStr, GetPos + 1, DataStr.Length - 1)
                 GetData(4) = SetSyn(4) & AY
 
-                SetSyn(5) = SetPos
+                SetSyn(5) = LastSign
                 AZ = GetLastData(DataStr)
                 GetData(5) = SetSyn(5) & AZ
             Case Else
@@ -684,20 +684,20 @@ Public Class FrmMain
             ' GetPos is the position of the sign that ends this value; callers cut the text just
             ' after it to reach the next value.
             GetPos = TEMP1
-            SetPos = "-"
+            LastSign = "-"
         Else
             If TEMP1 > 0 Then                       '文字が+の場合
                 GetPos = TEMP1
-                SetPos = ""
+                LastSign = ""
             Else
                 TEMP1 = TEMP2
                 GetPos = TEMP1
-                SetPos = "-"                        '文字が-の場合
+                LastSign = "-"                      '文字が-の場合
             End If
         End If
 
         ' Returns the text before the ending sign. Example: "55.4+0.80-3.2" gives "55.4", with
-        ' GetPos 5 and SetPos "".
+        ' GetPos 5 and LastSign "".
         TEMP = Mid(Str, 1, TEMP1 - 1)              'startから始まる文字を切り出し
 
         Return TEMP
@@ -887,7 +887,7 @@ Public Class FrmMain
         Dim logFile As String
         Dim logFileFullPath As String
         Dim Dirpath As String
-        Dim timefmaet As DateTime                                                       'ログ日時
+        Dim logTime As DateTime                                                         'ログ日時
 
         ' 文字コードを指定する
         enc = System.Text.Encoding.GetEncoding("Shift_JIS")
@@ -897,7 +897,7 @@ Public Class FrmMain
         ' written only when the file does not yet exist.
         logFile = TextBox2.Text & ".csv"
         logFileFullPath = Dirpath & "\" & logFile
-        timefmaet = DateTime.Now
+        logTime = DateTime.Now
 
         Dim Data As String
 
@@ -923,13 +923,13 @@ Public Class FrmMain
                 Using sw As New System.IO.StreamWriter(logFileFullPath, True, enc)     'ファイルオープン
 
                 If TextBox1.Text = "5WTA" Then                                          '加速度あり
-                    Data = Data & timefmaet.ToString & "," & GetData(0) & "," _
+                    Data = Data & logTime.ToString & "," & GetData(0) & "," _
                      & GetData(2) & "," & GetData(3) & "," & GetData(4) & "," & GetData(5) & vbCrLf
                 ElseIf TextBox1.Text = "5WT " Then                                      '温度あり
-                    Data = Data & timefmaet.ToString & "," & GetData(0) & "," _
+                    Data = Data & logTime.ToString & "," & GetData(0) & "," _
                   & GetData(2) & "," & vbCrLf
                 Else
-                    Data = Data & timefmaet.ToString & "," & GetData(0) & "," _
+                    Data = Data & logTime.ToString & "," & GetData(0) & "," _
                 & GetData(1) & "," & GetData(2) & "," & vbCrLf
                 End If
 
@@ -996,7 +996,7 @@ Public Class FrmMain
         Next
     End Sub
 
-    Private Sub Button5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnMonLog.Click         'WD5-MON ロギング取得
+    Private Sub BtnMonLog_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnMonLog.Click       'WD5-MON ロギング取得
 
         Dim Wdata(30) As String
         Dim WRdata(4) As String
@@ -1227,7 +1227,7 @@ Public Class FrmMain
 
                 Using sw As New System.IO.StreamWriter(logFileFullPath, True, enc)     'ファイルオープン
 
-                ' Cnt is inclusive; rows 0 to Cnt must already have been filled by Button5_Click.
+                ' Cnt is inclusive; rows 0 to Cnt must already have been filled by BtnMonLog_Click.
                 For DataNum = 0 To Cnt
                     Data = Data & DataGridView1.Rows(DataNum).Cells(0).Value.ToString & ","                '測定回数
                     Data = Data & DataGridView1.Rows(DataNum).Cells(1).Value.ToString & ","             '水分
