@@ -209,10 +209,8 @@ Public Class FrmMain
     Private Function SerialPort_DataReadAddress(ByVal SendDataLength As Integer, ByVal SendAddress As Byte) As Boolean
         Dim read_ok As Boolean = False
         Dim receive_sts As Boolean
-        Dim count As Boolean = False
         Dim maxBufSize As Integer = 0
         Dim time As Long
-        Dim current_timer As Long
         Dim start_timer As Long
         ' timeGetTime is in milliseconds; the difference from this start value drives the 1 s
         ' limit.
@@ -282,7 +280,6 @@ Public Class FrmMain
         Dim Rdata As String
         Dim info As String = "?!"
         Dim GetOk As DataDelegate
-        Dim str As String
         Dim d As String
 
         ' A failed break marks the unit as WD5-MON, otherwise WD5-USB. Either way SensMod is True,
@@ -317,7 +314,6 @@ Public Class FrmMain
         Dim Rdata As String
         Dim info As String = "*?!"
         Dim GetOk As DataDelegate
-        Dim str As String
         Dim d As String
 
         CmdWrite(info)                                              '書き込み処理
@@ -339,11 +335,9 @@ Public Class FrmMain
     End Function
 
     Private Function GetSensorInfo()
-        Dim ver As String
         Dim Rdata As String
         Dim infoStr As String = SensorAddress & "I!"
         Dim GetOk As DataDelegate
-        Dim str As String
         Dim d As String
 
         If SensMod = True Then              'arduinoセンサータイプの場合情報取得時、"*" 不要
@@ -507,7 +501,6 @@ Public Class FrmMain
         Dim Rdata As String
         Dim info As String = SensorAddress & "M!"
         Dim GetOk As DataDelegate
-        Dim str As String
         Dim d As String
 
         If SensMod = True Then               'arduinoセンサータイプの場合データ取得時、"*" 不要
@@ -570,13 +563,11 @@ Public Class FrmMain
 
 
     Private Sub DataTextWrite(ByVal DataStr As String)     'データリスト化
-        Dim Cal As String
         Dim TEMP2 As UInt16
-        Dim Wsta As UInt16
         Dim Tstr As String
         Dim Point As UInt16
 
-        Dim HS, CN, TE, AX, AY, AZ As String
+        Dim CN, TE, AX, AY, AZ As String
 
         ' Point is the first sign in the reply; an earlier "-" replaces an earlier-found "+".
         ' Everything up to and including it is dropped before the first value.
@@ -705,8 +696,6 @@ Public Class FrmMain
 
 
     Private Sub TextWrite()
-        Dim T As String
-
         Dim G As UInt16
 
         ' With the acceleration tab open, the three big labels show X, Y and Z instead of
@@ -1000,15 +989,12 @@ Public Class FrmMain
 
         Dim Wdata(30) As String
         Dim WRdata(4) As String
-        Dim info As String
         Dim data As String
         Dim rdata As String
         Dim Num As UInt16
         Dim Wnum As UInt16
         Dim GetOk As DataDelegate
-        Dim str As String
         Dim d As String
-        Dim DataStr As Double
 
 
         ' Only WD5-USB is refused here; an empty sensor type passes this check.
@@ -1174,7 +1160,6 @@ Public Class FrmMain
         Dim rdata As String
         Dim Wdata() As Byte
         Dim bytesize As Integer
-        Dim buff As Integer
         Dim dataStr As String
 
         ' Takes the byte count at this moment; bytes that arrive later are not part of this
