@@ -208,7 +208,6 @@ Public Class FrmMain
     '*************************************************************************
     Private Function SerialPort_DataReadAddress(ByVal SendDataLength As Integer, ByVal SendAddress As Byte) As Boolean
         Dim read_ok As Boolean = False
-        Dim receive_sts As Boolean
         Dim maxBufSize As Integer = 0
         Dim time As Long
         Dim start_timer As Long
@@ -220,8 +219,7 @@ Public Class FrmMain
                 time = timeGetTime()
                 'データが1秒間取れないならタイムアウト
                 If time - start_timer > 1000 Then
-                    receive_sts = False
-                    Return receive_sts
+                    Return False
                 End If
                 '●通信データ取得
                 maxBufSize = SerialPort1.BytesToRead
@@ -236,8 +234,7 @@ Public Class FrmMain
                     read_ok = True
                 End If
             Catch
-                receive_sts = False
-                Return receive_sts
+                Return False
             End Try
         End While
         Return True
@@ -267,11 +264,9 @@ Public Class FrmMain
     End Sub
 
     Public Function StartAdd(ByVal str1 As String)   'start address  & 0以降の文字を削除
-        Dim str As String = str1
         ' Returns the text after the first "!". When there is no "!", InStr gives 0 and the whole
         ' string is returned.
-        str = Mid(str, InStr(1, str, "!", vbTextCompare) + 1)
-        Return str
+        Return Mid(str1, InStr(1, str1, "!", vbTextCompare) + 1)
     End Function
 
     Private Function GetAddress()
@@ -655,9 +650,7 @@ Public Class FrmMain
     ''' throws.
     ''' </summary>
     Private Function GetLastData(ByVal Str As String)       '終端データ取得
-        Dim T As String = ""
-        T = Mid(Str, 1, Str.Length - 1)
-        Return T
+        Return Mid(Str, 1, Str.Length - 1)
     End Function
 
     Private Function GetTempData(ByVal Str As String)        '温度取得( 符号付きのデータ処理) & データ取得住所設定
@@ -1169,10 +1162,8 @@ Public Class FrmMain
         SerialPort1.Read(Wdata, 0, bytesize)
         rdata = ""
         For ReadNum = 0 To bytesize - 1
-            ' The byte is first turned into decimal text, then Hex converts it back, padded to two
-            ' digits. Example: 63 → "63" → "3F"; 5 becomes "05".
-            dataStr = Wdata(ReadNum)                               '数値を　16進数に変更して表示
-            dataStr = Hex(dataStr).PadLeft(2, "0"c)
+            ' Each byte becomes two hex digits. Example: 63 → "3F"; 5 becomes "05".
+            dataStr = Hex(Wdata(ReadNum)).PadLeft(2, "0"c)         '数値を　16進数に変更して表示
             rdata = rdata & dataStr
         Next
         Return rdata
